@@ -104,27 +104,25 @@ static int read_line(Project *p, char *line)
     return 0;
 }
 
-/* dwSetOrAdd 1, the only value the programs pass, replaces what was loaded. */
+/* dwSetOrAdd 1, the only value the programs pass, replaces what was loaded; a load that fails
+ * leaves no project loaded. */
 int EasyLoadNetworkProject(const char *file, int set_or_add)
 {
-    Project p = { 1 };
     char line[512];
     int err = 0;
     FILE *f = fopen(file, "r");
 
     (void)set_or_add;
+    free_project(&project);
     if (!f)
         return ERR_FILE;
     while (!err && fgets(line, sizeof line, f))
-        err = read_line(&p, line);
+        err = read_line(&project, line);
     fclose(f);
-    if (err) {
-        free_project(&p);
-        return err;
-    }
-    free_project(&project);
-    project = p;
-    return 0;
+    if (err)
+        free_project(&project);
+    project.loaded = !err;
+    return err;
 }
 
 int EasyLoadErrorMessage(int code, char *message)
