@@ -62,7 +62,7 @@ Public Class Form2Tests
     Public Sub WriteThenReadBack()
         Using f As New FormDriver(New Form2())
             f.LoadProject()
-            WriteAndRead(f, "41")
+            f.WriteThenRead("41")
             Assert.Equal(" 41", f("ReadAnser"))
             Assert.Equal({"Load Ok", "Write Ok", "Read Ok"}, f.Messages)
         End Using
@@ -72,7 +72,7 @@ Public Class Form2Tests
     Public Sub WriteAbove32767IsRefused()
         Using f As New FormDriver(New Form2())
             f.LoadProject()
-            WriteAndRead(f, "32768")
+            f.WriteThenRead("32768")
             Assert.Equal(" 0", f("ReadAnser"))
             Assert.Equal({"Load Ok", "Write Error : WriteData <= 32767", "Read Ok"}, f.Messages)
         End Using
@@ -82,7 +82,7 @@ Public Class Form2Tests
     Public Sub AutoIncrementCountsUntilStop()
         Using f As New FormDriver(New Form2())
             f.LoadProject()
-            WriteAndRead(f, "5")
+            f.WriteThenRead("5")
             f.Click("AutoBtn")
             Assert.True(f.WaitFor(Function() f("WriteData") = " 8"))
             f.Click("StopBtn")
@@ -95,7 +95,7 @@ Public Class Form2Tests
     Public Sub AutoIncrementStartsAgainFromZeroAt32767()
         Using f As New FormDriver(New Form2())
             f.LoadProject()
-            WriteAndRead(f, "32767")
+            f.WriteThenRead("32767")
             Assert.Equal(" 32767", f("ReadAnser"))
             f.Click("AutoBtn")
             Assert.True(f.WaitFor(Function() f("WriteData") <> "32767"))
@@ -103,16 +103,5 @@ Public Class Form2Tests
             Assert.Equal(" 0", f("ReadAnser"))
             Assert.Equal(" 1", f("WriteData"))
         End Using
-    End Sub
-
-    ''' <summary>Writes the value to PLC1 D1 and reads it back, with both boxes left on that device.</summary>
-    Private Shared Sub WriteAndRead(ByVal f As FormDriver, ByVal value As String)
-        f("WriteNode") = "PLC1"
-        f("WriteDevice") = "D1"
-        f("WriteData") = value
-        f.Click("Write")
-        f("ReadNode") = "PLC1"
-        f("ReadDevice") = "D1"
-        f.Click("Read")
     End Sub
 End Class

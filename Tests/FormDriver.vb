@@ -38,6 +38,17 @@ Friend Class FormDriver
         Click("LoadBtn")
     End Sub
 
+    ''' <summary>Writes the value to PLC1 D1 and reads it back, both boxes left on that device.</summary>
+    Public Sub WriteThenRead(ByVal value As String)
+        Box("WriteNode") = "PLC1"
+        Box("WriteDevice") = "D1"
+        Box("WriteData") = value
+        Click("Write")
+        Box("ReadNode") = "PLC1"
+        Box("ReadDevice") = "D1"
+        Click("Read")
+    End Sub
+
     ''' <summary>Runs the form's events until the condition holds, for at most the given seconds.</summary>
     Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 5) As Boolean
         Dim limit As Date = Now.AddSeconds(seconds)
@@ -66,5 +77,7 @@ Friend Class FormDriver
     Public Sub Dispose() Implements IDisposable.Dispose
         Answer.Dispose()
         Form.Dispose()
+        ' Lets the windows go from the screen now, before another test looks there.
+        Application.DoEvents()
     End Sub
 End Class

@@ -12,6 +12,8 @@
  *   string DEVICE TEXT    a string device, holding TEXT (the rest of the line) at first
  * Any other device name on a known node is a word device.
  */
+#include <math.h>
+#include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -20,7 +22,7 @@
 
 enum { KIND_WORD = 2, KIND_STR = 12 }; /* EASY_AppKind_SignedWord, EASY_AppKind_Str */
 
-enum { ERR_FILE = 1, ERR_LINE, ERR_HANDLE, ERR_NO_PROJECT, ERR_NODE, ERR_DEVICE, ERR_COUNT };
+enum { ERR_FILE = 1, ERR_LINE, ERR_HANDLE, ERR_NO_PROJECT, ERR_NODE, ERR_DEVICE, ERR_COUNT, ERR_RANGE, ERR_TYPE };
 static const char *messages[] = {
     NULL,
     "The network project file can't be opened",
@@ -30,6 +32,8 @@ static const char *messages[] = {
     "The node is not in the network project",
     "The device name is empty",
     "The count is out of range",
+    "The value is out of the device's range",
+    "The data type doesn't fit the device",
 };
 
 typedef struct {
@@ -191,4 +195,113 @@ int WriteDevice16M(int handle, const char *node, const char *device, const short
     if (!err)
         memcpy(d->words, data, count * sizeof *data);
     return err;
+}
+
+/*
+ * The variant calls. A word device reads as a managed Short() of count elements, handed over as
+ * VT_UNKNOWN through Mono's own COM wrapper, which Marshal.GetObjectForNativeVariant turns back
+ * into the array; a string device reads as its text, a BSTR. The members of Mono's embedding API
+ * below are exported by the mono executable that loads this library.
+ */
+enum { VT_R8 = 5, VT_BSTR = 8, VT_DISPATCH = 9, VT_UNKNOWN = 13 };
+
+typedef struct {
+    uint16_t vt, reserved[3];
+    union {
+        double number;
+        void *pointer;
+    } value;
+    void *record;
+} Variant;
+
+void *mono_domain_get(void);
+void *mono_get_corlib(void);
+void *mono_get_int16_class(void);
+void *mono_array_new(void *domain, void *element_class, uintptr_t length);
+void *mono_array_class_get(void *element_class, uint32_t rank);
+char *mono_array_addr_with_size(void *array, int element_size, uintptr_t index);
+uintptr_t mono_array_length(void *array);
+void *mono_object_get_class(void *object);
+void *mono_object_unbox(void *object);
+void *mono_class_from_name(void *image, const char *name_space, const char *name);
+void *mono_class_get_method_from_name(void *klass, const char *name, int param_count);
+void *mono_runtime_invoke(void *method, void *object, void **params, void **exception);
+
+/* Calls System.Runtime.InteropServices.Marshal.method(argument). */
+static void *marshal(const char *method, void *argument)
+{
+    void *klass = mono_class_from_name(mono_get_corlib(), "System.Runtime.InteropServices", "Marshal");
+    void *exception = NULL;
+    return mono_runtime_invoke(mono_class_get_method_from_name(klass, method, 1), NULL, &argument, &exception);
+}
+
+/* Finds the device; kind 0, the only value the programs pass, becomes the device's registered kind. */
+static int variant_device(const char *node, const char *device, short count, short *kind, Device **found)
+{
+    int err = find_device(node, device, count, found);
+    if (err)
+        return err;
+    if (*kind == 0)
+        *kind = (*found)->kind;
+    return *kind == KIND_WORD || *kind == KIND_STR ? 0 : ERR_TYPE;
+}
+
+int ReadDeviceVariant(const char *node, const char *device, Variant *data, short count, short kind)
+{
+    Device *d;
+    void *array;
+    int i, length, err = variant_device(node, device, count, &kind, &d);
+    const char *text;
+    uint16_t *bstr;
+
+    if (err)
+        return err;
+    if (kind == KIND_STR) {
+        text = (const char *)d->words;
+        length = strnlen(text, sizeof d->words);
+        bstr = malloc(4 + 2 * length + 2);
+        *(uint32_t *)bstr = 2 * length;
+        for (i = 0; i <= length; i++)
+            bstr[2 + i] = i < length ? (unsigned char)text[i] : 0;
+        data->vt = VT_BSTR;
+        data->value.pointer = bstr + 2;
+    } else {
+        array = mono_array_new(mono_domain_get(), mono_get_int16_class(), count);
+        memcpy(mono_array_addr_with_size(array, sizeof(short), 0), d->words, count * sizeof(short));
+        data->vt = VT_UNKNOWN;
+        data->value.pointer = *(void **)mono_object_unbox(marshal("GetIUnknownForObject", array));
+    }
+    return 0;
+}
+
+/* Takes a Double (Val of a box) or a Short() (the array read before), and stores it in the
+ * device's kind: a word device takes the numbers, a string device the text of a Double. */
+int WriteDeviceVariant(const char *node, const char *device, const Variant *data, short count, short kind)
+{
+    Device *d;
+    void *array;
+    double value;
+    int err = variant_device(node, device, count, &kind, &d);
+
+    if (err)
+        return err;
+    if (kind == KIND_STR && data->vt == VT_R8) {
+        memset(d->words, 0, sizeof d->words);
+        snprintf((char *)d->words, sizeof d->words, "%.15g", data->value.number);
+    } else if (kind == KIND_WORD && data->vt == VT_R8) {
+        value = nearbyint(data->value.number);
+        if (value < -32768 || value > 32767)
+            return ERR_RANGE;
+        d->words[0] = (short)value;
+    } else if (kind == KIND_WORD && (data->vt == VT_UNKNOWN || data->vt == VT_DISPATCH)) {
+        array = marshal("GetObjectForIUnknown", (void *)&data->value.pointer);
+        if (!array || mono_object_get_class(array) != mono_array_class_get(mono_get_int16_class(), 1))
+            return ERR_TYPE;
+        if (mono_array_length(array) < (uintptr_t)count)
+            return ERR_COUNT;
+        memcpy(d->words, mono_array_addr_with_size(array, sizeof(short), 0), count * sizeof(short));
+    } else {
+        return ERR_TYPE;
+    }
+    return 0;
 }
