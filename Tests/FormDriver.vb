@@ -68,8 +68,15 @@ Friend Class FormDriver
             ElseIf kind.Name = "DialogForm" Then
                 Dim dialog As Object = kind.GetField("owner", Hidden).GetValue(open)
                 Dim fields As Type = GetType(FileDialog)
-                CType(fields.GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = FileToOpen
-                CType(fields.GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                Dim fileName As ComboBox = CType(fields.GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox)
+                Dim openButton As Button = CType(fields.GetField("openSaveButton", Hidden).GetValue(dialog), Button)
+                ' Opens the file's folder first: the dialog refuses a file while the folder it shows
+                ' doesn't exist, as its saved folder or ~/Desktop may not, and says so in a message
+                ' box that this timer, busy in the click, can't answer.
+                For Each typed As String In {IO.Path.GetDirectoryName(FileToOpen), FileToOpen}
+                    fileName.Text = typed
+                    openButton.PerformClick()
+                Next
             End If
         Next
     End Sub
