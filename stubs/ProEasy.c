@@ -52,7 +52,6 @@ typedef struct {
 
 static Project project;
 static int handle_count;
-static int *wait_types;
 
 static void free_project(Project *p)
 {
@@ -140,8 +139,6 @@ int EasyLoadErrorMessage(int code, char *message)
 
 int CreateProServerHandle(void)
 {
-    wait_types = realloc(wait_types, (handle_count + 1) * sizeof *wait_types);
-    wait_types[handle_count] = 0;
     return ++handle_count;
 }
 
@@ -150,12 +147,11 @@ static int bad_handle(int handle)
     return handle < 1 || handle > handle_count;
 }
 
+/* There is no communication to wait for, so the wait type is only checked for its handle. */
 int EasySetWaitTypeM(int handle, int type)
 {
-    if (bad_handle(handle))
-        return ERR_HANDLE;
-    wait_types[handle - 1] = type;
-    return 0;
+    (void)type;
+    return bad_handle(handle) ? ERR_HANDLE : 0;
 }
 
 /* Finds the device, registering an unknown name on a known node as a word device. */
