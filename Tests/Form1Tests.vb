@@ -1,5 +1,3 @@
-Imports EasySampleVBDotNet
-
 ' EasySampleVBDotNet's jobs, through the real Form1 and the stand-ins for ProEasy.DLL and
 ' OleAut32.DLL: those of SharedJobTests, and the ones below.
 Public Class Form1Tests

@@ -1,5 +1,3 @@
-Imports SampleMVBDotNet
-
 ' SampleMVBDotNet's jobs, through the real Form2 and the stand-in for ProEasy.DLL: those of
 ' SharedJobTests, and the ones below.
 Public Class Form2Tests
