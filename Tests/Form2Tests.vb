@@ -8,12 +8,13 @@ Public Class Form2Tests
     End Function
 
     <Fact>
-    Public Sub WriteAbove32767IsRefused()
+    Public Sub WriteOutsideTheShortRangeIsRefused()
         Using f As New FormDriver(New Form2())
             f.LoadProject()
             f.WriteThenRead("32768")
+            f.WriteThenRead("-32769")
             Assert.Equal(" 0", f("ReadAnser"))
-            Assert.Equal({"Load Ok", "Write Error : WriteData <= 32767", "Read Ok"}, f.Messages)
+            Assert.Equal({"Load Ok", "Write Error : WriteData <= 32767", "Read Ok", "Write Error : WriteData >= -32768", "Read Ok"}, f.Messages)
         End Using
     End Sub
 

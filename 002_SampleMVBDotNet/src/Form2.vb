@@ -80,9 +80,12 @@ Partial Public Class Form2
         Node = WriteNode.Text
         Device = WriteDevice.Text
 
-        ' A Short can't hold values above 32767, and the assignment below would fail on them.
+        ' A Short holds only -32768 to 32767, and the assignment below would fail outside them.
         If Val(WriteData.Text) > 32767 Then
             MsgBox("Write Error : WriteData <= 32767", MsgBoxStyle.Critical)
+            Exit Sub
+        ElseIf Val(WriteData.Text) < -32768 Then
+            MsgBox("Write Error : WriteData >= -32768", MsgBoxStyle.Critical)
             Exit Sub
         Else
             Data1(0) = Val(WriteData.Text)
