@@ -705,7 +705,7 @@ Module ProEasy
 	Declare Function EasyUnlinkTimeBarM Lib "ProEasy.DLL" (ByVal hProServer As Integer, ByVal hTimeBar As Integer) As Integer												'Multi server 用リンク解除
 	Declare Function EasyDestroyTimeBar Lib "ProEasy.DLL" (ByVal hTimeBar As Integer) As Integer																			'タイムバーオブジェクトを消す
 	Declare Function EasyGetTimeBarRange Lib "ProEasy.DLL" (ByVal hTimeBar As Integer, ByRef odwStartTime As Integer, ByRef odwEndTime As Integer, ByRef odwLeftTime As Integer, ByRef odwRightTime As Integer) As Integer								'タイムバーの表示範囲の時間を得る
-	Declare Function _EasyGetTimeBarRangeVariant Lib "ProEasy.DLL" (ByVal hTimeBar As Integer, ByVal ovarStartTime As IntPtr, ByVal ovarEndTime As IntPtr, ByVal ovarLeftTime As IntPtr, ByVal ovarRightTime As IntPtr) As Integer
+	Declare Function _EasyGetTimeBarRangeVariant Lib "ProEasy.DLL" Alias "EasyGetTimeBarRangeVariant" (ByVal hTimeBar As Integer, ByVal ovarStartTime As IntPtr, ByVal ovarEndTime As IntPtr, ByVal ovarLeftTime As IntPtr, ByVal ovarRightTime As IntPtr) As Integer
 	''' <summary>
 	''' Four empty variants are filled in one call. Every GetObject runs before any Free, because
 	''' Free clears the block the value is read from.
