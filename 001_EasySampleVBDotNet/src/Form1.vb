@@ -27,7 +27,7 @@ Partial Public Class Form1
         'Read
         Node = ReadNode.Text
         Device = ReadDevice.Text
-        If (Node = "" And Device = "") Then
+        If (Node = "" Or Device = "") Then
             MsgBox("Node or Device ?")
             fAuto = False
             Exit Sub
@@ -54,7 +54,7 @@ Partial Public Class Form1
         'Write
         Node = WriteNode.Text
         Device = WriteDevice.Text
-        If (Node = "" And Device = "") Then
+        If (Node = "" Or Device = "") Then
             MsgBox("Node or Device ?")
             fAuto = False
             Exit Sub
