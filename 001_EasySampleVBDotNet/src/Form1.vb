@@ -33,7 +33,7 @@ Partial Public Class Form1
             Exit Sub
         End If
         Dim ReadData
-        lErr = ProEasy.ReadDeviceVariant(Node, Device, ReadData, 1, 0)
+        lErr = ProEasy.ReadDeviceVariant(Node, Device, ReadData, 1, ProEasy.EASY_AppKind_NULL)
         If (lErr <> 0) Then
             BoolErr = ProEasy.EasyLoadErrorMessage(lErr, ErrMsg)
             MsgBox("Read Error :" & ErrMsg)
@@ -59,7 +59,7 @@ Partial Public Class Form1
             fAuto = False
             Exit Sub
         End If
-        lErr = ProEasy.WriteDeviceVariant(Node, Device, ReadData, 1, 0)
+        lErr = ProEasy.WriteDeviceVariant(Node, Device, ReadData, 1, ProEasy.EASY_AppKind_NULL)
         If (lErr <> 0) Then
             BoolErr = ProEasy.EasyLoadErrorMessage(lErr, ErrMsg)
             MsgBox("Write Error :" & ErrMsg)
@@ -85,7 +85,7 @@ Partial Public Class Form1
         Device = ReadDevice.Text
         If (Node <> "" And Device <> "") Then
             Dim ReadData
-            lErr = ProEasy.ReadDeviceVariant(Node, Device, ReadData, 1, 0)
+            lErr = ProEasy.ReadDeviceVariant(Node, Device, ReadData, 1, ProEasy.EASY_AppKind_NULL)
             If (lErr <> 0) Then
                 BoolErr = ProEasy.EasyLoadErrorMessage(lErr, ErrMsg)
                 MsgBox("Read Error :" & ErrMsg)
@@ -112,7 +112,7 @@ Partial Public Class Form1
         ' non-numeric text gives 0, which is then written.
         WriteValue = Val(WriteData.Text)
         If (Node <> "" And Device <> "") Then
-            lErr = ProEasy.WriteDeviceVariant(Node, Device, WriteValue, 1, 0)
+            lErr = ProEasy.WriteDeviceVariant(Node, Device, WriteValue, 1, ProEasy.EASY_AppKind_NULL)
             If (lErr <> 0) Then
                 BoolErr = ProEasy.EasyLoadErrorMessage(lErr, ErrMsg)
                 MsgBox("Write Error :" & ErrMsg)
