@@ -585,7 +585,7 @@ Module ProEasy
 	Declare Function EasyBackupDataReadM Lib "ProEasy.DLL" (ByVal hProServer As Integer, ByVal sSaveFileName As String, ByVal sNodeName As String, ByVal BackupDataType As Integer, ByVal SaveMode As Integer) As Integer
 
 	'データの書き込み
-	Declare Function EasyBackupDataWriteM Lib "ProEasy.DLL" (ByVal hProServer As Integer, ByVal sSourceFileNamee As String, ByVal sNodeName As String, ByVal BackupDataType As Integer) As Integer
+	Declare Function EasyBackupDataWriteM Lib "ProEasy.DLL" (ByVal hProServer As Integer, ByVal sSourceFileName As String, ByVal sNodeName As String, ByVal BackupDataType As Integer) As Integer
 	''' <summary>
 	''' Like the non-M forms above, with the hProServer handle from CreateProServerHandle first.
 	''' </summary>
