@@ -231,7 +231,8 @@ static void *marshal(const char *method, void *argument)
     return mono_runtime_invoke(mono_class_get_method_from_name(klass, method, 1), NULL, &argument, &exception);
 }
 
-/* Finds the device; kind 0, the only value the programs pass, becomes the device's registered kind. */
+/* Finds the device; kind 0 (EASY_AppKind_NULL), the only value the programs pass, becomes the
+ * device's registered kind. */
 static int variant_device(const char *node, const char *device, short count, short *kind, Device **found)
 {
     int err = find_device(node, device, count, found);
